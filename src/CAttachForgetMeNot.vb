@@ -17,6 +17,8 @@ Partial Public Class CAttachForgetMeNot
 	Private Const m_section = "AttachForgetMeNot"
 	Private Const m_friendlyName = "Attachment Forget-Me-Not"
 
+	' The engine that YSStartup receives, late bound.
+	Private m_engine As Object
 	Private m_RDOSession As RDOSession
 	Private Const m_prefAlwaysPrompt = "AlwaysPrompt"
 	Private Const m_prefKeywords = "Keywords"
@@ -773,6 +775,21 @@ localError:
 		reason = "Error occurred in EnsureSettings " & " Reason: " & Err.Description
 		CYSUtil.YSUtil_MsgBox(reason, 0, "AttachForgetMeNot.EnsureSettings")
 	End Sub
+
+	''' <summary>
+	''' Returns the first message of the Drafts folder whose Subject equals subject, else Nothing.
+	''' </summary>
+	Private Function FindInDrafts(ByVal session As RDOSession, ByVal subject As String) As RDOMail
+		Const olFolderDrafts As Integer = 16
+		Dim draft As RDOMail
+
+		For Each draft In session.GetDefaultFolder(olFolderDrafts).Items
+			If draft.Subject = subject Then
+				Return draft
+			End If
+		Next draft
+		Return Nothing
+	End Function
 
 	''' <summary>
 	''' Forwards to the engine log, tagged with this module.
