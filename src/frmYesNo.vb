@@ -37,7 +37,7 @@ Friend Class frmYesNo
 		SetForegroundWindow(Me.Handle.ToInt32)
 		Exit Sub
 ErrorHandler:
-		ElnetoShared.CYSUtil.YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxResult.Ok, "AttachForgetMeNot.frmYesNoBlankSubject")
+		ElnetoShared.CYSUtil.YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxResult.Ok, "AttachForgetMeNot.frmYesNo")
 	End Sub
 
 	''' <summary>
