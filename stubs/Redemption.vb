@@ -58,7 +58,7 @@ Namespace Global.Redemption
 	Public Class RDOEncryptedMessage
 		Inherits RDOMail
 
-		Friend ClearText As RDOMail
+		Friend Property ClearText As RDOMail
 
 		Public Function GetDecryptedMessage() As RDOMail
 			Return ClearText
