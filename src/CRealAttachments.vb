@@ -13,10 +13,12 @@ Public Class CRealAttachments
 
 	Public Function Count(ByVal item As Object) As Integer
 		Dim index As Integer
+		Dim htmlBody As String
 
 		Count = 0
+		htmlBody = item.HTMLBody
 		For index = 1 To item.Attachments.Count
-			If Not IsInBody(item.Attachments.Item(index), item.HTMLBody) Then
+			If Not IsInBody(item.Attachments.Item(index), htmlBody) Then
 				Count = Count + 1
 			End If
 		Next index

@@ -19,13 +19,15 @@ Namespace Global.ElnetoShared
 		Public Shared Sub YSUtil_LoadLanguageStrings(ByRef langStrings As Collection, ByVal section As String)
 			Dim line As String
 			Dim inSection As Boolean
+			Dim equals As Integer
 
 			langStrings = New Collection
 			For Each line In File.ReadAllLines(Path.Combine(Path.GetDirectoryName(New Uri(GetType(CYSUtil).Assembly.CodeBase).LocalPath), m_languageFile))
+				equals = InStr(line, "=")
 				If line.StartsWith("[") Then
 					inSection = (line = "[" & section & "]")
-				ElseIf inSection And InStr(line, "=") > 1 Then
-					langStrings.Add(Mid(line, InStr(line, "=") + 1), Left(line, InStr(line, "=") - 1))
+				ElseIf inSection And equals > 1 Then
+					langStrings.Add(Mid(line, equals + 1), Left(line, equals - 1))
 				End If
 			Next line
 		End Sub
