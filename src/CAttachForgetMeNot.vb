@@ -311,7 +311,13 @@ localError:
 					Exit Function
 				End If
 
-				If item.Submitted = True Then
+				' Submitted is read under Resume Next, as contacts, appointments and tasks have
+				' none; such an item counts as not submitted.
+				Dim itemSubmitted As Boolean
+				On Error Resume Next
+				itemSubmitted = item.Submitted
+				On Error GoTo localError
+				If itemSubmitted = True Then
 					Exit Function
 				End If
 

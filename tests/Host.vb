@@ -55,14 +55,14 @@ Friend Module Host
 		End Sub
 
 		''' <summary>
-		''' Fires PreSave as the client does when the mail is sent, and returns Cancel. Each
-		''' question is answered with the button named answer; each message box is closed.
+		''' Fires PreSave as the client does when the mail (or item) is sent, and returns Cancel.
+		''' Each question is answered with the button named answer; each message box is closed.
 		''' </summary>
-		Public Function Send(Optional ByVal answer As String = "cmdNo") As Boolean
+		Public Function Send(Optional ByVal answer As String = "cmdNo", Optional ByVal item As Object = Nothing) As Boolean
 			Using timer As New System.Windows.Forms.Timer With {.Interval = 100}
 				AddHandler timer.Tick, Sub() AnswerTopDialog(answer)
 				timer.Start()
-				Return m_engine.YSFireItemEvent(EventSelectors.EventSelectorType.SES_PreSave, Mail)
+				Return m_engine.YSFireItemEvent(EventSelectors.EventSelectorType.SES_PreSave, If(item, Mail))
 			End Using
 		End Function
 

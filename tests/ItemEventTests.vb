@@ -120,4 +120,19 @@ Public Class ItemEventTests
 		Assert.False(run.Send())
 		Assert.Empty(run.Dialogs)
 	End Sub
+
+	''' <summary>
+	''' A saved item without a Submitted member, as a contact is.
+	''' </summary>
+	Public Class ContactItem
+	End Class
+
+	<Fact>
+	Public Sub ContactSavesWithoutErrorBox()
+		ResetSettings()
+		Dim run As New Run("Report", "Please see the attached report")
+
+		Assert.False(run.Send(item:=New ContactItem))
+		Assert.Empty(run.Dialogs)
+	End Sub
 End Class
