@@ -490,12 +490,12 @@ localError:
 									myKeywords.KeywordList = exceptionsList
 
 									' Exceptions are plain text split on ";", not regular
-									' expressions. Each is found case-insensitively by InStr, else
-									' by YSUtil_Compare, and any nonzero result from either is
-									' taken off totalHits.
+									' expressions. Each is counted case-insensitively by Split, else
+									' by YSUtil_Compare, and its count of matches is taken off
+									' totalHits.
 									For keywordCount = 1 To myKeywords.PhraseCount
 										keyword = myKeywords.PhraseItem(keywordCount)
-										thisPhraseHits = InStr(1, underTest, keyword, CompareMethod.Text)
+										thisPhraseHits = UBound(Split(underTest, keyword, , CompareMethod.Text))
 										If thisPhraseHits = 0 Then
 											thisPhraseHits = CYSUtil.YSUtil_Compare(underTest, keyword)
 										End If

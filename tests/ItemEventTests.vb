@@ -59,13 +59,15 @@ Public Class ItemEventTests
 		Assert.Empty(run.Dialogs)
 	End Sub
 
-	<Fact>
-	Public Sub ExceptionPhraseMeansNoQuestion()
-		ResetSettings("ExceptionsList=regards;attached report")
-		Dim run As New Run("Report", "Please see the attached report")
+	<Theory>
+	<InlineData("attached report", "Please see the attached report", False)>
+	<InlineData("attached list", "The attached report covers May. See the attached list of names as well.", True)>
+	Public Sub ExceptionPhraseTakesAwayItsHits(ByVal exception As String, ByVal body As String, ByVal asks As Boolean)
+		ResetSettings("ExceptionsList=regards;" & exception)
+		Dim run As New Run("Report", body)
 
-		Assert.False(run.Send())
-		Assert.Empty(run.Dialogs)
+		Assert.Equal(asks, run.Send())
+		Assert.Equal(asks, run.Dialogs.Contains("Missing Attachment?"))
 	End Sub
 
 	<Fact>
