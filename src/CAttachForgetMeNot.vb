@@ -35,7 +35,7 @@ Partial Public Class CAttachForgetMeNot
 	Private Declare Function GetForegroundWindow Lib "user32" () As Integer
 	Private Declare Function GetWindow Lib "user32" (ByVal hWnd As Integer, ByVal wCmd As Integer) As Integer
 
-	Private Sub Class_Terminate_Renamed()
+	Private Sub Class_Terminate()
 		m_RDOSession = Nothing
 		m_engine = Nothing
 	End Sub
@@ -242,14 +242,14 @@ localError:
 		Dim keywordList As String
 		Dim attachmentCount As Integer
 		Dim acceptableAttachments As Integer
-		Dim theCollection As CRealAttachments
+		Dim realAttachments As CRealAttachments
 		Dim olApp As Application
 		Dim thisPhraseHits As Integer
 		Dim totalHits As Integer
 		Dim encryptedOrSigned As Boolean
 		Dim olDecryptedEmail As RDOEncryptedMessage
 		Dim theEntryId As String
-		Dim formTester As frmYesNoBlankSubject
+		Dim formBlankSubject As frmYesNoBlankSubject
 		Dim reason As String
 		Dim functionName As String
 		Dim exceptionsList As String
@@ -282,10 +282,10 @@ localError:
 				If Err.Number = 0 Then
 					If Trim(strSubject) = "" Then
 
-						formTester = New frmYesNoBlankSubject
+						formBlankSubject = New frmYesNoBlankSubject
 
-						formTester.ShowDialog()
-						tryAgain = formTester.result
+						formBlankSubject.ShowDialog()
+						tryAgain = formBlankSubject.result
 
 						' Only vbNo cancels; any other form result lets the save continue.
 						If tryAgain = vbNo Then
@@ -294,7 +294,7 @@ localError:
 							Cancel = False
 						End If
 
-						formTester = Nothing
+						formBlankSubject = Nothing
 
 					End If
 				End If
@@ -429,11 +429,11 @@ localError:
 						acceptableAttachments = CInt(GetSetting(CYSUtil.YSUtil_GetAppTitle(), m_section, m_prefNormalAttachmentCount, "0"))
 
 						' Examine for existence of normal type of attachment
-						theCollection = New CRealAttachments
-						theCollection.olApp = m_engine.olApp
-						theCollection.Section = m_section
+						realAttachments = New CRealAttachments
+						realAttachments.olApp = m_engine.olApp
+						realAttachments.Section = m_section
 
-						attachmentCount = theCollection.Count(item)
+						attachmentCount = realAttachments.Count(item)
 
 						' Attachments up to NormalAttachmentCount count as none. With the default
 						' 0, any attachment skips the scan; with 1, one attachment is still
@@ -534,7 +534,7 @@ localError:
 					End If
 
 					olEmail = Nothing
-					theCollection = Nothing
+					realAttachments = Nothing
 					olApp = Nothing
 
 				End If
