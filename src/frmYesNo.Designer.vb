@@ -18,8 +18,8 @@ Partial Class frmYesNo
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents Label2 As System.Windows.Forms.Label
-	Public WithEvents Label1 As System.Windows.Forms.Label
+	Public WithEvents lblSendAnyway As System.Windows.Forms.Label
+	Public WithEvents lblAttachmentWarning As System.Windows.Forms.Label
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
@@ -27,37 +27,37 @@ Partial Class frmYesNo
 		Me.components = New System.ComponentModel.Container()
 		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmYesNo))
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-		Me.Label2 = New System.Windows.Forms.Label
-		Me.Label1 = New System.Windows.Forms.Label
+		Me.lblSendAnyway = New System.Windows.Forms.Label
+		Me.lblAttachmentWarning = New System.Windows.Forms.Label
 		Me.cmdYes = New C1.Win.C1Input.C1Button
 		Me.cmdNo = New C1.Win.C1Input.C1Button
 		Me.SuspendLayout()
 		'
-		'Label2
+		'lblSendAnyway
 		'
-		Me.Label2.BackColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(250, Byte), Integer))
-		Me.Label2.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.Label2.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.Label2.Location = New System.Drawing.Point(19, 60)
-		Me.Label2.Name = "Label2"
-		Me.Label2.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.Label2.Size = New System.Drawing.Size(310, 21)
-		Me.Label2.TabIndex = 3
-		Me.Label2.Text = "Do you want to send this email anyway?"
+		Me.lblSendAnyway.BackColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(250, Byte), Integer))
+		Me.lblSendAnyway.Cursor = System.Windows.Forms.Cursors.Default
+		Me.lblSendAnyway.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblSendAnyway.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.lblSendAnyway.Location = New System.Drawing.Point(19, 60)
+		Me.lblSendAnyway.Name = "lblSendAnyway"
+		Me.lblSendAnyway.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.lblSendAnyway.Size = New System.Drawing.Size(310, 21)
+		Me.lblSendAnyway.TabIndex = 3
+		Me.lblSendAnyway.Text = "Do you want to send this email anyway?"
 		'
-		'Label1
+		'lblAttachmentWarning
 		'
-		Me.Label1.BackColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(250, Byte), Integer))
-		Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.Label1.Location = New System.Drawing.Point(20, 15)
-		Me.Label1.Name = "Label1"
-		Me.Label1.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.Label1.Size = New System.Drawing.Size(313, 31)
-		Me.Label1.TabIndex = 0
-		Me.Label1.Text = "An attachment keyword was detected, but an attachment was not found."
+		Me.lblAttachmentWarning.BackColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(250, Byte), Integer))
+		Me.lblAttachmentWarning.Cursor = System.Windows.Forms.Cursors.Default
+		Me.lblAttachmentWarning.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblAttachmentWarning.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.lblAttachmentWarning.Location = New System.Drawing.Point(20, 15)
+		Me.lblAttachmentWarning.Name = "lblAttachmentWarning"
+		Me.lblAttachmentWarning.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.lblAttachmentWarning.Size = New System.Drawing.Size(313, 31)
+		Me.lblAttachmentWarning.TabIndex = 0
+		Me.lblAttachmentWarning.Text = "An attachment keyword was detected, but an attachment was not found."
 		'
 		'cmdYes
 		'
@@ -91,8 +91,8 @@ Partial Class frmYesNo
 		Me.ClientSize = New System.Drawing.Size(355, 133)
 		Me.Controls.Add(Me.cmdNo)
 		Me.Controls.Add(Me.cmdYes)
-		Me.Controls.Add(Me.Label2)
-		Me.Controls.Add(Me.Label1)
+		Me.Controls.Add(Me.lblSendAnyway)
+		Me.Controls.Add(Me.lblAttachmentWarning)
 		Me.Cursor = System.Windows.Forms.Cursors.Default
 		Me.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)

@@ -53,8 +53,8 @@ ErrorHandler:
 	''' Keys 9 and 10 are shared with the blank-subject dialog, so editing them changes both.
 	''' </summary>
 	Private Sub SetControlsWithLocalStrings()
-		Label1.Text = ElnetoShared.CYSUtil.YSUtil_GetHelpForControl(m_langStrings, "7")
-		Label2.Text = ElnetoShared.CYSUtil.YSUtil_GetHelpForControl(m_langStrings, "8")
+		lblAttachmentWarning.Text = ElnetoShared.CYSUtil.YSUtil_GetHelpForControl(m_langStrings, "7")
+		lblSendAnyway.Text = ElnetoShared.CYSUtil.YSUtil_GetHelpForControl(m_langStrings, "8")
 		cmdYes.Text = ElnetoShared.CYSUtil.YSUtil_GetHelpForControl(m_langStrings, "9")
 		cmdNo.Text = ElnetoShared.CYSUtil.YSUtil_GetHelpForControl(m_langStrings, "10")
 	End Sub
