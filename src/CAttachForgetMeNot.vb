@@ -251,7 +251,6 @@ localError:
 		Dim theEntryId As String
 		Dim formBlankSubject As frmYesNoBlankSubject
 		Dim reason As String
-		Dim functionName As String
 		Dim exceptionsList As String
 
 
@@ -342,9 +341,8 @@ localError:
 					If (osApp.Version.StartsWith("15")) Then
 						If CYSUtil.OutlookTypeName(item) = "MeetingItem" Then
 							itemWasFresh = False
-							functionName = "ProcessItem"
 							msg = "Save declined for " & CYSUtil.OutlookTypeName(item) & " with subject '" & item.Subject & "'"
-							WriteToLog(functionName, msg)
+							WriteToLog("ProcessItem", msg)
 						End If
 					End If
 
@@ -362,9 +360,8 @@ localError:
 						' for the EntryID and Drafts lookups.
 						item.Save
 
-						functionName = "ProcessItem"
-						underTest = "Calling Save on " & CYSUtil.OutlookTypeName(item) & " with subject '" & item.Subject & "'"
-						WriteToLog(functionName, underTest)
+						msg = "Calling Save on " & CYSUtil.OutlookTypeName(item) & " with subject '" & item.Subject & "'"
+						WriteToLog("ProcessItem", msg)
 					End If
 
 					encryptedOrSigned = IsItSignedOrEncrypted(item)
@@ -396,9 +393,7 @@ localError:
 
 						If olEmail Is Nothing Then
 							msg = "Error occurred: Failed to obtain item."
-							result = 0
-							underTest = ""
-							CYSUtil.YSUtil_MsgBox(msg, result, underTest)
+							CYSUtil.YSUtil_MsgBox(msg, 0, "")
 							Exit Function
 						End If
 					End If
@@ -406,7 +401,7 @@ localError:
 					On Error GoTo localError
 
 					' Load init settings
-					alwaysPrompt = CInt(GetSetting(CYSUtil.YSUtil_GetAppTitle(), m_section, m_prefAlwaysPrompt, "0"))
+					alwaysPrompt = GetSetting(CYSUtil.YSUtil_GetAppTitle(), m_section, m_prefAlwaysPrompt, "0")
 
 					' Any nonzero AlwaysPrompt shows the question for every qualifying item and
 					' skips the attachment and keyword checks.
@@ -426,7 +421,7 @@ localError:
 						End If
 					Else
 
-						acceptableAttachments = CInt(GetSetting(CYSUtil.YSUtil_GetAppTitle(), m_section, m_prefNormalAttachmentCount, "0"))
+						acceptableAttachments = GetSetting(CYSUtil.YSUtil_GetAppTitle(), m_section, m_prefNormalAttachmentCount, "0")
 
 						' Examine for existence of normal type of attachment
 						realAttachments = New CRealAttachments
@@ -563,7 +558,6 @@ localError:
 		Dim messageClass As String
 		Dim msg As String
 		Dim isSigned As Boolean
-		Dim functionName As String
 
 		messageClass = olEmail.MessageClass
 		messageClass = messageClass.ToLower
@@ -587,9 +581,8 @@ localError:
 			End If
 		End If
 
-		functionName = "SignedOrEncrypted"
 		msg = "MessageClass: " & messageClass & "; Signed: " & isSigned
-		WriteToLog(functionName, msg)
+		WriteToLog("SignedOrEncrypted", msg)
 
 		If (CYSUtil.OutlookTypeName(olEmail) = "MailItem" Or CYSUtil.OutlookTypeName(olEmail) = "PostItem") Then
 
@@ -601,16 +594,14 @@ localError:
 				olProperty = olEmail.PropertyAccessor
 				propertyVal = olProperty.GetProperty("http://schemas.microsoft.com/mapi/proptag/0x6E010003")
 
-				functionName = "IsItSigned"
 				msg = "Original flag value is: " & propertyVal
-				WriteToLog(functionName, msg)
+				WriteToLog("IsItSigned", msg)
 				' bit zero is encrypted
 				' bit one is signed
 
 				If propertyVal And 1 Then
-					functionName = "IsItSigned"
 					msg = "Encrypted: True"
-					WriteToLog(functionName, msg)
+					WriteToLog("IsItSigned", msg)
 				Else
 					' Not encrypted;
 				End If
@@ -618,14 +609,12 @@ localError:
 				' Only bit one decides the result. A value of 3 or 2 returns True, while 1
 				' (encrypted only) is logged and returns False.
 				If propertyVal And 2 Then
-					functionName = "IsItSigned"
 					msg = "Signed: True"
-					WriteToLog(functionName, msg)
+					WriteToLog("IsItSigned", msg)
 					isSigned = True
 				Else
-					functionName = "IsItSigned"
 					msg = "Signed: False"
-					WriteToLog(functionName, msg)
+					WriteToLog("IsItSigned", msg)
 					isSigned = False
 				End If
 
@@ -639,16 +628,14 @@ localError:
 				Dim propertyVal As Long
 
 				propertyVal = olEmail.Fields("http://schemas.microsoft.com/mapi/proptag/0x6E010003")
-				functionName = "IsItSignedRDO"
 				msg = "Original flag value is: " & propertyVal
-				WriteToLog(functionName, msg)
+				WriteToLog("IsItSignedRDO", msg)
 				' bit zero is encrypted
 				' bit one is signed
 
 				If propertyVal And 1 Then
-					functionName = "IsItSignedRDO"
 					msg = "Encrypted: True"
-					WriteToLog(functionName, msg)
+					WriteToLog("IsItSignedRDO", msg)
 				Else
 					' Not encrypted;
 				End If
@@ -656,14 +643,12 @@ localError:
 				' Same test for RDO objects, read through Fields. Here it replaces whatever the
 				' message class gave, so a class match can end up False.
 				If propertyVal And 2 Then
-					functionName = "IsItSignedRDO"
 					msg = "Signed: True"
-					WriteToLog(functionName, msg)
+					WriteToLog("IsItSignedRDO", msg)
 					isSigned = True
 				Else
-					functionName = "IsItSignedRDO"
 					msg = "Signed: False"
-					WriteToLog(functionName, msg)
+					WriteToLog("IsItSignedRDO", msg)
 					isSigned = False
 				End If
 
@@ -693,8 +678,6 @@ localError:
 		Dim myRegExp As Regex
 		Dim collection As MatchCollection
 		Dim reason As String
-		Dim result As MsgBoxResult
-		Dim procName As String
 		Dim compareCount As Integer
 
 		If findIn <> "" Then
@@ -711,9 +694,7 @@ localError:
 			Else
 
 				reason = "Error occurred.  Reason: " & "No pattern specified."
-				result = vbOK
-				procName = "AttachForgetMeNot.FindRegularExpressionMatch"
-				CYSUtil.YSUtil_MsgBox(reason, result, procName)
+				CYSUtil.YSUtil_MsgBox(reason, vbOK, "AttachForgetMeNot.FindRegularExpressionMatch")
 			End If
 		End If
 
@@ -723,14 +704,10 @@ localError:
 localError:
 
 		reason = "Error occurred.  Reason: " & Err.Description
-		result = vbOK
-		procName = "AttachForgetMeNot.FindRegularExpressionMatch"
-		CYSUtil.YSUtil_MsgBox(reason, result, procName)
+		CYSUtil.YSUtil_MsgBox(reason, vbOK, "AttachForgetMeNot.FindRegularExpressionMatch")
 		Err.Clear()
 		reason = "Continuing..."
-		result = vbOK
-		procName = "AttachForgetMeNot.FindRegularExpressionMatch"
-		CYSUtil.YSUtil_MsgBox(reason, result, procName)
+		CYSUtil.YSUtil_MsgBox(reason, vbOK, "AttachForgetMeNot.FindRegularExpressionMatch")
 
 		compareCount = CYSUtil.YSUtil_Compare(findIn, pattern)
 		Return compareCount
